@@ -96,6 +96,7 @@ Public Class frmPrinterSelector
                         If lngRet = 0 Then
                             'デフォルト デフォルト プリンタ設定成功
                             blnTemp = True
+                            m_blnChanged = (strPrinterName <> m_strBeforeDefaultPrinterName)
                             ' プリンタ選択
                             Me.lstPrinter.Items(intIndex).Selected = True
                             Exit For

@@ -189,7 +189,7 @@ Public Class frmSelectPrinter
                     intPrinterNameIndex = intPrinterNameIndex + 1
                 Next
 
-                If lblChangePrinterName.Text.Length > 0 And lblChangePrinterName.Text <> lblBeforePrinterName.Text And m_blnChanged = False Then
+                If lblChangePrinterName.Text.Length > 0 And lblChangePrinterName.Text <> lblBeforePrinterName.Text Then
                     m_blnChanged = True
                 Else
                     m_blnChanged = False
