@@ -21,21 +21,11 @@ Public Class ManagementObject
 
     ' Rewrites the printer list so that exactly this printer is marked as the default.
     Private Shared Function SetDefaultPrinter(ByVal strName As String) As UInteger
-        Dim strLines As New List(Of String)
-        Dim blnFound As Boolean = False
-        For Each strLine As String In IO.File.ReadAllLines(ManagementObjectSearcher.ListPath)
-            If strLine.Trim.Length = 0 Then Continue For
-            If strLine.StartsWith(ManagementObjectSearcher.DefaultMark) Then
-                strLine = strLine.Substring(ManagementObjectSearcher.DefaultMark.Length)
-            End If
-            If strLine = strName Then
-                blnFound = True
-                strLine = ManagementObjectSearcher.DefaultMark & strLine
-            End If
-            strLines.Add(strLine)
-        Next
-        If Not blnFound Then Return ERROR_INVALID_PRINTER_NAME
-        IO.File.WriteAllLines(ManagementObjectSearcher.ListPath, strLines)
+        Dim strNames As List(Of String) = New ManagementObjectSearcher("Select * from Win32_Printer").Get() _
+            .Cast(Of ManagementObject).Select(Function(p) CStr(p("Name"))).ToList()
+        If Not strNames.Contains(strName) Then Return ERROR_INVALID_PRINTER_NAME
+        IO.File.WriteAllLines(ManagementObjectSearcher.ListPath,
+            strNames.Select(Function(n) If(n = strName, ManagementObjectSearcher.DefaultMark & n, n)))
         Return 0
     End Function
 End Class
