@@ -79,8 +79,8 @@ Public Class frmPrinterSelector
         '------------------------------------------------------------------------------------------
         Dim blnTemp As Boolean = False
         Dim intIndex As Integer = 0
-        ' An empty name returns False without querying WMI.
-        If strPrinterName.Length > 0 Then
+        ' An empty name, or none when no default printer was found at load, returns False without querying WMI.
+        If Len(strPrinterName) > 0 Then
             Try
                 'Win32_Printer COMオブジェクトをコレクトする
                 Dim objSearch As New ManagementObjectSearcher("Select * from Win32_Printer")
@@ -111,6 +111,8 @@ Public Class frmPrinterSelector
                     ' the list was filled at load.
                     intIndex += 1
                 Next
+                objCollection.Dispose()
+                objSearch.Dispose()
             Catch ex As Exception
             End Try
         End If

@@ -153,8 +153,8 @@ Public Class frmSelectPrinter
         Dim intPrinterNameIndex As Integer = 0
         Dim blnRet As Boolean = False
 
-        ' An empty name returns False without querying WMI.
-        If strPrinterName.Length > 0 Then
+        ' An empty name, or none when no default printer was found at load, returns False without querying WMI.
+        If Len(strPrinterName) > 0 Then
             ' Any exception from the query or the call is swallowed, so callers see only False.
             Try
                 queryString = "Select * from Win32_Printer"
@@ -188,6 +188,8 @@ Public Class frmSelectPrinter
                     ' only while that order equals the order used at load.
                     intPrinterNameIndex = intPrinterNameIndex + 1
                 Next
+                queryCollection.Dispose()
+                query.Dispose()
 
                 If lblChangePrinterName.Text.Length > 0 And lblChangePrinterName.Text <> lblBeforePrinterName.Text Then
                     m_blnChanged = True
