@@ -72,7 +72,7 @@ Public Class frmSelectPrinter
         Dim queryString As String = ""
         Dim query As ManagementObjectSearcher
         Dim queryCollection As ManagementObjectCollection
-        Dim reery As ManagementObject
+        Dim queryItem As ManagementObject
         Dim objItem As ListViewItem
         Dim lngAttributes As Long
 
@@ -80,24 +80,24 @@ Public Class frmSelectPrinter
         query = New ManagementObjectSearcher(queryString)
         queryCollection = query.Get()
 
-        For Each reery In queryCollection
+        For Each queryItem In queryCollection
 
             objItem = New ListViewItem()
-            objItem.Text = reery.Item("Name").ToString()
+            objItem.Text = queryItem.Item("Name").ToString()
             lstPrinter.Items.Add(objItem)
 
-            lngAttributes = Convert.ToInt64(reery.Item("Attributes"))
+            lngAttributes = Convert.ToInt64(queryItem.Item("Attributes"))
             ' Bit &H4 of Win32_Printer.Attributes marks the current default printer. That row is
             ' preselected, and its name becomes the rollback target.
             If (lngAttributes And &H4) = &H4 Then
                 'デフォルトプリンタ
                 lstPrinter.Items(lstPrinter.Items.Count - 1).Selected = True
-                m_strBeforeDefaultPrinterName = reery.Item("Name").ToString()
+                m_strBeforeDefaultPrinterName = queryItem.Item("Name").ToString()
                 lblBeforePrinterName.Text = m_strBeforeDefaultPrinterName
             End If
 
             ' Each printer object is disposed as soon as its row has been added.
-            reery.Dispose()
+            queryItem.Dispose()
 
         Next
 
