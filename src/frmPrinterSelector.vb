@@ -9,7 +9,7 @@ Public Class frmPrinterSelector
     Private m_strBeforeDefaultPrinterName As String     '開始時点の既定のプリンタ
     Private m_blnChanged As Boolean                     'プリンタを変更したかのフラグ
     '-----------------------------------------------------------------------
-    Private Sub frmSelectPrinter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPrinterSelector_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '
         '   Form がロードされる際にインストールされているプリンタリストを取得する
         '
@@ -47,7 +47,7 @@ Public Class frmPrinterSelector
         objSearch.Dispose()
     End Function
     '------------------------------------------------------------------------------------------
-    Private Sub frmSelectPrinter_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmPrinterSelector_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         '
         '   Form の大きさが変更された際に、部品の大きさを変更する
         '
