@@ -23,7 +23,6 @@ Public Class frmPrinterSelector
         '   機能説明: プリンタドライバーのリストを取得する
         '   備考    : WMI を利用して情報を収集している
         '-------------------------------------------------------------------------------------
-        Dim strTemp As String = ""
         'インストールされているプリンタＩＤリストを探す
         Dim objSearch As New ManagementObjectSearcher("Select * from Win32_Printer")
         Dim objCollection As ManagementObjectCollection = objSearch.Get()
