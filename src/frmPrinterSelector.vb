@@ -76,7 +76,7 @@ Public Class frmPrinterSelector
         '   返り値      : True:  設定が成功
         '                 False: 設定が失敗
         '------------------------------------------------------------------------------------------
-        Dim blnTemp As Boolean = False
+        Dim blnRet As Boolean = False
         Dim intIndex As Integer = 0
         ' An empty name, or none when no default printer was found at load, returns False without querying WMI.
         If Len(strPrinterName) > 0 Then
@@ -94,7 +94,7 @@ Public Class frmPrinterSelector
                         Dim lngRet As Long = Convert.ToInt64(objOutPar("returnValue"))
                         If lngRet = 0 Then
                             'デフォルト デフォルト プリンタ設定成功
-                            blnTemp = True
+                            blnRet = True
                             m_blnChanged = (strPrinterName <> m_strBeforeDefaultPrinterName)
                             ' プリンタ選択
                             Me.lstPrinter.Items(intIndex).Selected = True
@@ -115,7 +115,7 @@ Public Class frmPrinterSelector
             Catch ex As Exception
             End Try
         End If
-        Return blnTemp
+        Return blnRet
     End Function
     '------------------------------------------------------------------------------------------
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
