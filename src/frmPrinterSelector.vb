@@ -93,7 +93,7 @@ Public Class frmPrinterSelector
                         ' SetDefaultPrinter reports success with a returnValue of 0.
                         Dim lngRet As Long = Convert.ToInt64(objOutPar("returnValue"))
                         If lngRet = 0 Then
-                            'デフォルト デフォルト プリンタ設定成功
+                            'デフォルト プリンタ設定成功
                             blnRet = True
                             m_blnChanged = (strPrinterName <> m_strBeforeDefaultPrinterName)
                             ' プリンタ選択
